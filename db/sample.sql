@@ -13,14 +13,15 @@ INSERT INTO item VALUES
     ('IT002', 'Gauze Roll', 'CON', 'N', 0, 'B', 'P'),
     ('IT003', 'Syringe 5ml', 'CON', 'N', 0, 'S', 'P'),
     ('IT004', 'Cotton Pack', 'CON', 'N', 0, 'N', 'P');
--- IT001: an expired batch, two in stock, one without stock; IT004 has no stock at all.
+-- IT001: an expired batch, two in stock, one without stock; IT004: no stock left.
 INSERT INTO stock VALUES
     ('OU1', 'IT001', 'PA01', 'GRN', '1001', '1', current_date - 30, 5, 0, 20, 1, 1, 0),
     ('OU1', 'IT001', 'PA02', 'GRN', '1002', '1', current_date + 180, 10, 4, 20, 1, 1, 0),
     ('OU1', 'IT001', 'PA03', 'GRN', '1003', '1', current_date + 360, 20, 0, 20, 1, 1, 0),
     ('OU1', 'IT001', 'PA04', 'GRN', '1004', '1', current_date + 540, 0, 0, 20, 1, 1, 0),
     ('OU1', 'IT002', 'GZ01', 'GRN', '1005', '1', current_date + 365, 50, 0, 120, 2, 3, 0),
-    ('OU1', 'IT003', 'SY01', 'GRN', '1006', '1', current_date + 365, 30, 0, 50, 5, 1, 0);
+    ('OU1', 'IT003', 'SY01', 'GRN', '1006', '1', current_date + 365, 30, 0, 50, 5, 1, 0),
+    ('OU1', 'IT004', 'CT01', 'GRN', '1007', '1', current_date + 365, 0, 0, 15, 1, 1, 0);
 -- This month is open at OU1; an earlier month was processed.
 INSERT INTO stock_month VALUES
     ('OU1', date_trunc('month', current_date), 'O'),
