@@ -82,11 +82,7 @@ test() {
     runner=$(ls "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
     local status=0
     SITE_URL="http://127.0.0.1:$HTTP_PORT" mono "$runner" "$ROOT/tests/bin/Tests.dll" -noshadow -xml "$RUN/tests.xml" || status=$?
-    python3 - "$RUN/tests.xml" <<'PY'
-import sys, xml.etree.ElementTree as ET
-a = ET.parse(sys.argv[1]).getroot().find('assembly')
-print(f"{a.get('passed')} passed, {a.get('failed')} failed, {a.get('skipped')} skipped")
-PY
+    grep -o "<assembly [^>]*>" "$RUN/tests.xml" | sed -E "s/.* passed=\"([0-9]+)\" failed=\"([0-9]+)\" skipped=\"([0-9]+)\".*/\1 passed, \2 failed, \3 skipped/"
     return $status
 }
 
