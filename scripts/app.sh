@@ -1,6 +1,6 @@
 #!/usr/bin/env bash
 # The project's commands: install | build | db | start | stop | test
-#   install  apt-get what is missing (Mono, fastcgi-mono-server4, nginx-light, PostgreSQL, jQuery, Chromium)
+#   install  apt-get what is missing (Mono, fastcgi-mono-server4, nginx-light, PostgreSQL, jQuery and jQuery UI)
 #   build    builds the site (src/bin) and the sign-in stand-in
 #   db       starts PostgreSQL on 127.0.0.1 and (re)loads db/schema.sql and db/sample.sql
 #   start    db, then the site: fastcgi-mono-server4 behind nginx on 127.0.0.1
@@ -17,12 +17,12 @@ mkdir -p "$RUN"
 
 install() {
     local missing=0
-    for cmd in mono fastcgi-mono-server4 nginx psql chromium; do command -v $cmd >/dev/null || missing=1; done
+    for cmd in mono fastcgi-mono-server4 nginx psql curl; do command -v $cmd >/dev/null || missing=1; done
     [ -d /usr/lib/postgresql ] && [ -d /usr/share/javascript/jquery-ui-themes/cupertino ] || missing=1
     [ $missing = 0 ] && return
     apt-get update
     DEBIAN_FRONTEND=noninteractive apt-get install -y mono-complete mono-fastcgi-server4 nginx-light postgresql \
-        libjs-jquery libjs-jquery-ui libjs-jquery-ui-theme-cupertino chromium
+        libjs-jquery libjs-jquery-ui libjs-jquery-ui-theme-cupertino curl
 }
 
 build() {

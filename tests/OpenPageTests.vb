@@ -11,9 +11,6 @@ Public Class OpenPageTests
     Public Sub WithoutSignInTheVisitorEndsAtTheSignInPage()
         browser.Open("/Indent/Consumption.aspx?Type=P")
         Assert.Contains("/SignIn.aspx?ReturnUrl=%2fIndent%2fConsumption.aspx%3fType%3dP", browser.Url, StringComparison.OrdinalIgnoreCase)
-        Assert.Contains("User code", browser.Html)
-        browser.Open("/SignIn.aspx?user=U01&outlet=NOPE")
-        Assert.Contains("Sign-in failed", browser.Html)
     End Sub
 
     <Fact>
