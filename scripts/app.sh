@@ -12,7 +12,6 @@ HTTP_PORT=${HTTP_PORT:-8080}
 FCGI_PORT=${FCGI_PORT:-9123}
 PG_PORT=5433
 PGDATA=/var/tmp/consumption-pg
-PGBIN=$(ls -d /usr/lib/postgresql/*/bin 2>/dev/null | sort -V | tail -1)
 mkdir -p "$RUN"
 
 install() {
