@@ -23,7 +23,8 @@ Public Class Indent_IndentPrint
     End Sub
 
     Private Sub PrintStockConsumption(ByVal code As String, ByVal type As String)
-        Dim _dt As DataTable = New IndentBLL().GetHistoryDetails(code)
+        Dim _bll As New IndentBLL
+        Dim _dt As DataTable = _bll.GetHistoryDetails(code)
         Dim html As New StringBuilder("<!DOCTYPE html><html><head><title>Stock Consumption</title>" &
             "<link href='../css/EMRStyle.css' rel='stylesheet' type='text/css' /></head><body>")
         If _dt.Rows.Count = 0 Then
@@ -33,9 +34,9 @@ Public Class Indent_IndentPrint
         End If
         html.Append("<h2>" & If(type = "P", "Patient Wise Consumption", "Stock Consumption") & "</h2><table class='SummaryTable'>")
         html.Append(Row("td", "Doc#", _dt.Rows(0)("dec_no"), "Date", _dt.Rows(0)("ded_date")))
-        html.Append(Row("td", "Clinic", New IndentBLL().GetClinic(Session("HoCode")).Rows(0)("Mhc_Desc"), "Outlet", Session("IndentOutletName")))
+        html.Append(Row("td", "Clinic", _bll.GetClinic(Session("HoCode")).Rows(0)("Mhc_Desc"), "Outlet", Session("IndentOutletName")))
         If type = "P" Then
-            Dim patient As DataTable = New IndentBLL().GetPatientDetails(code)
+            Dim patient As DataTable = _bll.GetPatientDetails(code)
             html.Append(Row("td", "Patient ID", patient.Rows(0)("pt_no"), "Patient Name", patient.Rows(0)("ptc_ptname")))
         End If
         html.Append("</table><table class='CommonTable' width='100%'>")
