@@ -584,7 +584,7 @@ Public Class Indent_Consumption
                         Dim itemmcode As String
                         For i As Integer = 0 To RptrStoreRequestTable.Items.Count - 1
                             dr = dt.NewRow()
-                            dr("ItemSlno") = CType(.Items(i).FindControl("hdnItemId"), HtmlInputHidden).Value
+                            dr("slno") = dt.Rows.Count + 1
                             dr("ItemSlno") = CType(.Items(i).FindControl("hdnItemId"), HtmlInputHidden).Value
                             dr("mc_code") = CType(.Items(i).FindControl("hdn_mc_code"), HtmlInputHidden).Value
                             dr("mcc_desc") = CType(.Items(i).FindControl("hdn_mcc_desc"), HtmlInputHidden).Value
@@ -602,6 +602,7 @@ Public Class Indent_Consumption
                             dr("Itc_Breakable") = CType(.Items(i).FindControl("hdn_Breakable"), HtmlInputHidden).Value
                             dr("Itn_Breakqty") = CType(.Items(i).FindControl("hdn_BreakQty"), HtmlInputHidden).Value
                             dr("CSSD") = CType(.Items(i).FindControl("hdn_CSSD"), HtmlInputHidden).Value
+                            dr("item_alias") = CType(.Items(i).FindControl("hdn_itemcode"), HtmlInputHidden).Value
 
                             itemmcode = CType(.Items(i).FindControl("hdnItemId"), HtmlInputHidden).Value
                             If CType(.Items(i).FindControl("hdnItemId"), HtmlInputHidden).Value <> e.CommandArgument.ToString Then
@@ -1194,6 +1195,17 @@ Public Class Indent_Consumption
                         _Drow = _DtProList.NewRow()
                         _Drow("Qtyconsum") = "0"
                         _Drow("Looseconsum") = "0"
+                        While True
+                            Dim ExpDate As Date
+                            _genFun.ConvertToDate(_DtrowM.Rows(i)("Itd_Expdate").ToString, ExpDate, "dd/MM/yyyy")
+                            If ExpDate >= Date.Today Then
+                                Exit While
+                            End If
+                            i = i + 1
+                            If i > _DtrowM.Rows.Count - 1 Then
+                                GoTo flag
+                            End If
+                        End While
                         Dim itembatch As String = _DtrowM.Rows(i)("Batch").ToString.Trim
                         Dim DBItcode As String = _DtrowM.Rows(i)("IT_CODE").ToString.Trim
                         Dim Itemdocno As String = _DtrowM.Rows(i)("ITC_DOCNO").ToString.Trim
@@ -1219,17 +1231,6 @@ Public Class Indent_Consumption
                             End With
                         Next
                         Dim itnqty As Integer = If(IsDBNull(_DtrowM.Rows(i)("Itn_Qty")), 0, _DtrowM.Rows(i)("Itn_Qty"))
-                        While True
-                            Dim ExpDate As Date
-                            _genFun.ConvertToDate(_DtrowM.Rows(i)("Itd_Expdate").ToString, ExpDate, "dd/MM/yyyy")
-                            If ExpDate >= Date.Today Then
-                                Exit While
-                            End If
-                            i = i + 1
-                            If i > _DtrowM.Rows.Count - 1 Then
-                                GoTo flag
-                            End If
-                        End While
                         _Drow("Slno") = _DtProList.Rows.Count + 1
                         _Drow("Batch") = _DtrowM.Rows(i)("Batch").ToString()
                         _Drow("Itc_Desc") = Itc_Desc
@@ -1243,7 +1244,7 @@ Public Class Indent_Consumption
                         _Drow("Itc_Breakable") = _DtrowM.Rows(i)("ITC_BREAKABLE")
                         _Drow("Itn_BreakQty") = _DtrowM.Rows(i)("ITN_BREAKQTY")
                         _Drow("It_Code") = _DtrowM.Rows(i)("IT_CODE").ToString
-                        _Drow("ItemSlno") = _DtProList.Rows.Count + 1
+                        _Drow("ItemSlno") = Val(_dtNewRow("ItemSlno")) + _DtProList.Rows.Count
                         _Drow("Itc_Docno") = _DtrowM.Rows(i)("ITC_DOCNO").ToString
                         _Drow("Itc_Doctype") = _DtrowM.Rows(i)("ITC_DOCTYPE").ToString
                         _Drow("Itc_Slno") = _DtrowM.Rows(i)("ITC_SLNO").ToString

@@ -11,7 +11,7 @@ Public Class Indent_IndentPrint
     Implements System.Web.SessionState.IRequiresSessionState
     Dim _genfun As New GenFunction
 
-    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             _genfun.CheckSession()
             If Request.QueryString("Page") = "StockConsump" Then

@@ -55,6 +55,30 @@ Public Class EntryTests
     End Sub
 
     <Fact>
+    Public Sub KeepsSlNoAndItemCodeAfterADeleteAndEditsTheClickedLine()
+        browser.AddLine("IT003", "SY01", "3")
+        browser.AddLine("IT002", "GZ01", "5")
+        browser.ClickInRow("DietListingimgDelete", 0)
+        browser.EnterItem("IT001").SetField("txtQtyConsum", "4").Click("StoreReqImagebtnAdd")
+        browser.Click("btSplitByBatch")
+        browser.ClickInRow("DietListingimgEdit", 1)
+        Assert.Equal({"IT001", "PA02", "4"}, {browser.Field("txt_itemalias"), browser.Field("txt_batch"), browser.Field("txtQtyConsum")})
+        browser.SetField("txtQtyConsum", "6").Click("StoreReqImagebtnAdd")
+        Assert.Equal({"IT002 GZ01 5 0", "IT001 PA02 6 0"}, browser.Lines())
+        Assert.Equal({"1 IT002", "2 IT001"}, browser.Fields.Keys.Where(Function(k) k.EndsWith("$hdn_slno")).Select(
+            Function(k) browser.Fields(k) & " " & browser.Fields(k.Replace("hdn_slno", "hdn_itemcode"))))
+    End Sub
+
+    <Fact>
+    Public Sub SplitSaysItemAlreadyAddedForABatchBehindAnExpiredOne()
+        browser.AddLine("IT001", "PA02", "2")
+        browser.EnterItem("IT001").SetField("txtQtyConsum", "12").Click("StoreReqImagebtnAdd")
+        browser.Click("btSplitByBatch")
+        Assert.True(browser.Says("ShowError('Warning','Item already added')"))
+        Assert.Equal({"IT001 PA02 2 0", "IT001 PA03 12 0"}, browser.Lines())
+    End Sub
+
+    <Fact>
     Public Sub SavesAStockWiseConsumption()
         browser.AddLine("IT001", "PA02", "3")
         browser.AddLine("IT003", "SY01", "4")

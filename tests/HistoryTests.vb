@@ -144,7 +144,7 @@ Public Class HistoryTests
         browser.SetField("hdnActionState", "Print").Click("MsgButton")
         Assert.True(browser.Says("$('#btnPrint').trigger('click');"))
         browser.Open("/Indent/IndentPrint.aspx?Page=StockConsump&Code=" & key & "&typeval=P&Module=")
-        Assert.Contains("<td>Doc#</td><td>000001</td>", browser.Html)
+        Assert.Single(Regex.Matches(browser.Html, "<td>Doc#</td><td>000001</td>").Cast(Of Match)())
         Assert.Contains("<td>Patient ID</td><td>P0001</td><td>Patient Name</td><td>Ravi Kumar</td>", browser.Html)
         Assert.Contains("<td>IT001</td><td>Paracetamol 500mg</td><td>PA02</td><td>3</td><td>0</td>", browser.Html)
         Assert.Contains("window.print()", browser.Html)

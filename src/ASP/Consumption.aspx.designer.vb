@@ -981,7 +981,7 @@ Namespace ASP
         Public Sub __DataBinding__control41(ByVal sender As Object, ByVal e As EventArgs)
             Dim target As ImageButton = CType(sender, ImageButton)
             Dim container As RepeaterItem = CType(target.BindingContainer, RepeaterItem)
-            target.CommandArgument = Convert.ToString(container.DataItem("slno"), CultureInfo.CurrentCulture)
+            target.CommandArgument = Convert.ToString(container.DataItem("ItemSlno"), CultureInfo.CurrentCulture)
         End Sub
 
         <DebuggerNonUserCode()>
