@@ -268,7 +268,8 @@ Public Class Indent_Consumption
 
             Return HtmlData
         Catch ex As Exception
-            Return Nothing
+            _genFun.AddToLogFile("Method : " + System.Reflection.MethodInfo.GetCurrentMethod().Name + " , Exception: " & ex.Message + " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            Throw
         End Try
 
 
@@ -586,6 +587,7 @@ Public Class Indent_Consumption
                             dr = dt.NewRow()
                             dr("slno") = dt.Rows.Count + 1
                             dr("ItemSlno") = CType(.Items(i).FindControl("hdnItemId"), HtmlInputHidden).Value
+                            dr("DbSerialNo") = CType(.Items(i).FindControl("hdnDBSerialNo"), HtmlInputHidden).Value
                             dr("mc_code") = CType(.Items(i).FindControl("hdn_mc_code"), HtmlInputHidden).Value
                             dr("mcc_desc") = CType(.Items(i).FindControl("hdn_mcc_desc"), HtmlInputHidden).Value
                             dr("it_code") = CType(.Items(i).FindControl("hdn_it_code"), HtmlInputHidden).Value
@@ -884,6 +886,8 @@ Public Class Indent_Consumption
                         consumptItmDto.ReAgConspQLoose = Val(CType(.Items(i).FindControl("hdn_Looseoh"), HtmlInputHidden).Value)
                         consumptItmDto.ReAgConspQQty = CType(.Items(i).FindControl("hdn_qoh"), HtmlInputHidden).Value
                         consumptItmDto.ReAgConspRemarks = CType(.Items(i).FindControl("hdn_remarks"), HtmlInputHidden).Value
+                    Else
+                        Return False
                     End If
                     consumptItmDto.ReAgConspBrkQty = CType(.Items(i).FindControl("hdn_BreakQty"), HtmlInputHidden).Value
                     consumptItmDto.ReAgConspBreakable = CType(.Items(i).FindControl("hdn_Breakable"), HtmlInputHidden).Value
@@ -944,6 +948,7 @@ Public Class Indent_Consumption
                     Dim consumpdt As Date
                     If Not _genFun.ConvertToDate(div_date.InnerText, consumpdt, "dd/MM/yyyy") Then
                         _genFun.RunScript(Me, "ShowError('Error','Invalid Date');", False)
+                        Exit Sub
                     End If
                     Dim i As Integer = New PharmacyStoreBLL().CheckMonthlyProcessExists(Session("IndentOutletCode"), consumpdt, "O")
                     If i = 0 Then
@@ -975,6 +980,8 @@ Public Class Indent_Consumption
             If Not IsNothing(hdt) Then
                 hdnEdtDbSerialNo.Value = decSlno
                 ClientSideJavaScriptExecute()
+            Else
+                Return False
             End If
             If hdnConformtn.Value = "DeleteDirec" Then
                 BackButton.Visible = True
@@ -1191,6 +1198,7 @@ Public Class Indent_Consumption
                 QtyLooseTot = Val(_dtNewRow("Looseconsum"))
                 If Itc_Desc <> "" Then
                     For i As Integer = 0 To _DtrowM.Rows.Count - 1
+                        If i > _DtrowM.Rows.Count - 1 Then Exit For
 
                         _Drow = _DtProList.NewRow()
                         _Drow("Qtyconsum") = "0"
@@ -1222,11 +1230,13 @@ Public Class Indent_Consumption
                                     _DtrowM.Rows.RemoveAt(i)
                                     _DtrowM.AcceptChanges()
                                     _genFun.RunScript(Me, "ShowError('Warning','Item already added');", False)
+                                    If i > _DtrowM.Rows.Count - 1 Then GoTo flag
                                     itembatch = _DtrowM.Rows(i)("Batch").ToString.Trim
                                     DBItcode = _DtrowM.Rows(i)("IT_CODE").ToString.Trim
                                     Itemdocno = _DtrowM.Rows(i)("ITC_DOCNO").ToString.Trim
                                     Itemdotype = _DtrowM.Rows(i)("ITC_DOCTYPE").ToString.Trim
                                     Itemslno = _DtrowM.Rows(i)("ITC_SLNO").ToString.Trim
+                                    j = -1
                                 End If
                             End With
                         Next

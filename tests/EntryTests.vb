@@ -79,6 +79,16 @@ Public Class EntryTests
     End Sub
 
     <Fact>
+    Public Sub SplitTakesNoBatchThatIsAlreadyALineInAnyOrder()
+        browser.AddLine("IT001", "PA03", "18")
+        browser.AddLine("IT001", "PA02", "2")
+        browser.EnterItem("IT001").SetField("txtQtyConsum", "12").Click("StoreReqImagebtnAdd")
+        browser.Click("btSplitByBatch")
+        Assert.True(browser.Says("ShowError('Warning','Item already added')"))
+        Assert.Equal({"IT001 PA03 18 0", "IT001 PA02 2 0"}, browser.Lines())
+    End Sub
+
+    <Fact>
     Public Sub SavesAStockWiseConsumption()
         browser.AddLine("IT001", "PA02", "3")
         browser.AddLine("IT003", "SY01", "4")

@@ -11,10 +11,10 @@ Public Class HistoryTests
     End Sub
 
     ''' <summary>Saves a consumption of 3 units of IT001 batch PA02 through the page and returns its key.</summary>
-    Private Function Save(Optional patient As String = Nothing) As String
+    Private Function Save(Optional patient As String = Nothing, Optional remarks As String = "") As String
         browser.Open("/Indent/Consumption.aspx" & If(patient Is Nothing, "", "?Type=P"))
         If patient IsNot Nothing Then browser.SetField("txtpt_no", patient)
-        browser.AddLine("IT001", "PA02", "3")
+        browser.SetField("txtremarls", remarks).AddLine("IT001", "PA02", "3")
         browser.PostBack("SaveButton")
         Return browser.Field("hdnSerial")
     End Function
@@ -57,7 +57,7 @@ Public Class HistoryTests
 
     <Fact>
     Public Sub ViewsASavedConsumption()
-        Dim key As String = Save("P0002")
+        Dim key As String = Save("P0002", "Cut 2"" & <3""")
         Execute("UPDATE consumption SET ded_date = current_date - 1")
         browser.Open("/Indent/Consumption.aspx?Type=P")
         browser.ClickInRow("ListingimgEdit", 0)
@@ -67,6 +67,8 @@ Public Class HistoryTests
         Assert.Equal("P0002", browser.Field("txtpt_no"))
         Assert.Equal("Meena Das", browser.Text("div_patientName"))
         Assert.Equal(key, browser.Field("hdnSerial"))
+        Assert.Contains("title=""Cut 2&quot; &amp; &lt;3&quot;"">", browser.Html)
+        Assert.DoesNotContain("Cut 2"" & <3""", browser.Html)
         Assert.True(browser.Says("setBtn();"))
         Assert.Contains("name=""deleteButton""", browser.Html)
         Execute("UPDATE consumption SET dec_cancel = 'Y'")
@@ -86,6 +88,9 @@ Public Class HistoryTests
         Assert.True(browser.Says("ShowError('Info','Data deleted successfully')"))
         Assert.Equal("Y", Scalar("SELECT dec_cancel FROM consumption"))
         Assert.Equal({10D, 4D}, Stock("IT001", "PA02"))
+        browser.Click("MsgButton")
+        Assert.True(browser.Says("ShowError('Info','Cannot Cancelled')"))
+        Assert.False(browser.Says("ShowError('Info','Data deleted successfully')"))
     End Sub
 
     <Fact>

@@ -959,8 +959,8 @@ Namespace ASP
             target.SetDataBoundString(1, Convert.ToString(container.DataItem("Looseoh"), CultureInfo.CurrentCulture))
             target.SetDataBoundString(2, Convert.ToString(container.DataItem("qtyconsum"), CultureInfo.CurrentCulture))
             target.SetDataBoundString(3, Convert.ToString(container.DataItem("Looseconsum"), CultureInfo.CurrentCulture))
-            target.SetDataBoundString(4, Convert.ToString(container.DataItem("remarks"), CultureInfo.CurrentCulture))
-            target.SetDataBoundString(5, Convert.ToString(container.DataItem("remarks"), CultureInfo.CurrentCulture))
+            target.SetDataBoundString(4, HttpUtility.HtmlEncode(Convert.ToString(container.DataItem("remarks"), CultureInfo.CurrentCulture)))
+            target.SetDataBoundString(5, HttpUtility.HtmlEncode(Convert.ToString(container.DataItem("remarks"), CultureInfo.CurrentCulture)))
         End Sub
 
         <DebuggerNonUserCode()>

@@ -163,7 +163,7 @@ Namespace Cylaza.Mediware.CAS.Core
             Return "DO"
         End Function
 
-        ''' <summary>Cancels a consumption and puts its quantities back on their stock rows.</summary>
+        ''' <summary>Cancels a consumption and puts its quantities back on their stock rows; Nothing when it was not cancelled.</summary>
         Public Function DeleteConsumption(ByVal decSlno As String) As Object
             Using con = Open(), tx = con.BeginTransaction()
                 If Command(con, tx, "UPDATE consumption SET dec_cancel = 'Y' WHERE dec_slno = @p0 AND dec_cancel = 'N'",
@@ -174,6 +174,8 @@ Namespace Cylaza.Mediware.CAS.Core
                         " WHERE d.dec_slno = @p0 AND s.ou_code = c.ou_code AND s.it_code = d.it_code AND s.batch = d.batch" &
                         " AND s.itc_doctype = d.itc_doctype AND s.itc_docno = d.itc_docno AND s.itc_slno = d.itc_slno",
                         {CInt(decSlno)}).ExecuteNonQuery()
+                Else
+                    Return Nothing
                 End If
                 tx.Commit()
                 Return True
