@@ -87,8 +87,6 @@ Public Class Indent_Consumption
         Response.AppendHeader("content-disposition", "attachment;filename=PendingPrerequestList.doc")
         Response.ContentEncoding = System.Text.Encoding.UTF7
         Response.ContentType = "application/vnd-word"
-        Dim stringWrite As New System.IO.StringWriter()
-        Dim htmlWrite As New System.Web.UI.HtmlTextWriter(stringWrite)
         Response.Flush()
         Response.End()
     End Sub
@@ -113,8 +111,6 @@ Public Class Indent_Consumption
     End Sub
 
     Public Sub LoadPageInitData()
-        Dim _bllStroeReq As New StoreRequisitionBLL
-        Dim _indentBll As New GeneralStoreBLL
         Dim dt As DataTable = New DataTable()
         hdnReqtBy.Value = DirectCast(Session("UserName"), String)
         div_date.InnerText = Date.Now.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
@@ -145,10 +141,8 @@ Public Class Indent_Consumption
     End Sub
 
     Public Sub GetStoreRequisitionHistory()
-        Dim _bllStoreReq As New StoreRequisitionBLL
         Dim _genFun As New GenFunction
         Dim _Patient As New PatientBLL
-        Dim dt As DataTable = New DataTable()
         Dim Fdate, Tdate, TxnSerial, ptno As String
         ptno = ""
         Type = Request.QueryString("Type")
@@ -342,7 +336,6 @@ Public Class Indent_Consumption
                         _genFun.RunScript(Me, "ResetRepeater()", False)
                         Exit Sub
                     End If
-                    Dim BatchRequired As String = CType(item.FindControl("hdnBatchRequired"), HtmlInputHidden).Value.Trim
                     If (CType(item.FindControl("txt_batch"), HtmlInputText).Value.Length = 0 Or CType(item.FindControl("hdnbatch"), HtmlInputHidden).Value.Length = 0) Then
                         _genFun.RunScript(Me, "$('#btSplitByBatch').trigger('click');", True)
                         Exit Sub
@@ -460,14 +453,9 @@ Public Class Indent_Consumption
                         End If
                     End If
                     dr("mc_code") = CType(item.FindControl("hdnmc_code"), HtmlInputHidden).Value
-                    Dim datamc_code As String = CType(item.FindControl("hdnmc_code"), HtmlInputHidden).Value
                     dr("mcc_desc") = CType(item.FindControl("hdnmcc_desc"), HtmlInputHidden).Value
-                    Dim datamcc_desc As String = CType(item.FindControl("hdnmcc_desc"), HtmlInputHidden).Value
                     dr("it_code") = CType(item.FindControl("hdnit_code"), HtmlInputHidden).Value
-                    Dim dataitc_desc As String = CType(item.FindControl("hdnit_code"), HtmlInputHidden).Value
                     dr("itc_desc") = CType(item.FindControl("hdnitc_desc"), HtmlInputHidden).Value
-                    Dim dataitcdesc As String = CType(item.FindControl("hdnitc_desc"), HtmlInputHidden).Value
-                    Dim dataitBatch As String = CType(item.FindControl("hdnbatch"), HtmlInputHidden).Value
                     dr("batch") = CType(item.FindControl("hdnbatch"), HtmlInputHidden).Value
                     dr("qoh") = CType(item.FindControl("hdnqoh"), HtmlInputHidden).Value
                     dr("qtyconsum") = Val(CType(item.FindControl("txtQtyConsum"), HtmlInputText).Value)
@@ -482,7 +470,6 @@ Public Class Indent_Consumption
                     dr("DbSerialNo") = CType(item.FindControl("hidFooterDbSerialNo"), HtmlInputHidden).Value
                     dr("CSSD") = CType(item.FindControl("hdnCSSD"), HtmlInputHidden).Value
                     dr("item_alias") = CType(item.FindControl("hdnFooteritcode"), HtmlInputHidden).Value
-                    Dim dataitemalias As String = CType(item.FindControl("hdnFooteritcode"), HtmlInputHidden).Value
                     Dim BatchRequiredYN As String = CType(item.FindControl("hdnBatchRequired"), HtmlInputHidden).Value.Trim
                     If BatchRequiredYN = "Y" Then
                         dr("MCC_BATCHRQD") = "Y"
@@ -572,7 +559,6 @@ Public Class Indent_Consumption
                                 CType(footitem.FindControl("hdnCSSD"), HtmlInputHidden).Value = CType(RptrStoreRequestTable.Items(i).FindControl("hdn_CSSD"), HtmlInputHidden).Value
                                 CType(footitem.FindControl("hdnFooteritcode"), HtmlInputHidden).Value = CType(RptrStoreRequestTable.Items(i).FindControl("hdn_itemcode"), HtmlInputHidden).Value
                                 CType(footitem.FindControl("txt_itemalias"), HtmlInputText).Value = CType(RptrStoreRequestTable.Items(i).FindControl("hdn_itemcode"), HtmlInputHidden).Value
-                                Dim txtcode As String = CType(RptrStoreRequestTable.Items(i).FindControl("hdn_itemcode"), HtmlInputHidden).Value
                                 CType(footitem.FindControl("hdnBatchRequired"), HtmlInputHidden).Value = CType(RptrStoreRequestTable.Items(i).FindControl("hdnBatchReqd"), HtmlInputHidden).Value
                                 footitem = Nothing
                             End If
@@ -582,7 +568,6 @@ Public Class Indent_Consumption
                     'Removes the Row having the CommandArgument value equal to itemslno 
                     With RptrStoreRequestTable
                         dt.Clear()
-                        Dim itemmcode As String
                         For i As Integer = 0 To RptrStoreRequestTable.Items.Count - 1
                             dr = dt.NewRow()
                             dr("slno") = dt.Rows.Count + 1
@@ -606,7 +591,6 @@ Public Class Indent_Consumption
                             dr("CSSD") = CType(.Items(i).FindControl("hdn_CSSD"), HtmlInputHidden).Value
                             dr("item_alias") = CType(.Items(i).FindControl("hdn_itemcode"), HtmlInputHidden).Value
 
-                            itemmcode = CType(.Items(i).FindControl("hdnItemId"), HtmlInputHidden).Value
                             If CType(.Items(i).FindControl("hdnItemId"), HtmlInputHidden).Value <> e.CommandArgument.ToString Then
                                 dt.Rows.Add(dr)
                             End If
@@ -690,7 +674,6 @@ Public Class Indent_Consumption
     End Sub
     Protected Sub MsgButton_Click(sender As Object, e As EventArgs) Handles MsgButton.Click
         If hdnActionState.Value = "Cancel" Then
-            Dim stockConsumptionDto As New StockConsumptionDto
             If hdnConformtn.Value = "DeleteDirec" Then
                 BackButton.Visible = True
             End If
@@ -730,7 +713,6 @@ Public Class Indent_Consumption
 
     End Sub
     Protected Sub RptrStoreReqHistory_ItemCommand(source As Object, e As RepeaterCommandEventArgs) Handles RptrStoreReqHistory.ItemCommand
-        Dim stockConsumptionDto As New StockConsumptionDto
         Try
             Dim slno As String = e.CommandArgument
             btnPrint.Attributes.Add("data-code", e.CommandArgument.ToString())
@@ -766,10 +748,6 @@ Public Class Indent_Consumption
                     End If
 
                 Case "DeleteRow"
-                    Dim dt As New DataTable
-                    Dim tblItemSlno As Integer = 0
-                    Dim rowSlNo As Integer = 0
-                    Dim dbslno As String = ""
                     _dt = New IndentBLL().GetHistoryDetails(slno)
                     hdnSerial.Value = slno
                     Dim chkstk = New IndentBLL().CheckingConsumptionStatus(slno)
@@ -931,7 +909,6 @@ Public Class Indent_Consumption
     End Function
 
     Protected Sub deleteButton_Click(sender As Object, e As EventArgs) Handles deleteButton.Click
-        Dim stockConsumptionDto As New StockConsumptionDto
         Dim slno As String = hdnSerial.Value
         hdnConformtn.Value = "DeleteDirec"
         Try
@@ -1150,13 +1127,8 @@ Public Class Indent_Consumption
             Dim _DtrowM As DataTable
             Dim _Drow As DataRow
             Dim Itc_Desc As String
-            Dim Batch As String
-            Dim item_Alias As String
-            Dim Mc_Code As String
-            Dim Mcc_Desc As String
             Dim QtyItem As Integer = 0
             Dim QtyItemLoose As Integer = 0
-            Dim total_Amount As Decimal = 0
             Dim QtyItemTot As Decimal = 0
 
             Dim QtyLooseTot As Integer = 0
@@ -1166,10 +1138,6 @@ Public Class Indent_Consumption
 
             _DtrowM = New DataTable()
             _bll = New IndentBLL()
-            Batch = ""
-            item_Alias = ""
-            Mc_Code = ""
-            Mcc_Desc = ""
             'select for itcode
             _DtrowM = _bll.GetBatchList(medCode, HttpContext.Current.Session("IndentOutletCode"), "", "", "")
             If _DtrowM.Rows.Count > 0 Then
@@ -1187,12 +1155,6 @@ Public Class Indent_Consumption
             If _DtrowM.Rows.Count > 0 Then
                 ncount = 0
                 Itc_Desc = _dtNewRow("Itc_Desc")
-                Dim newRowBatch = _dtNewRow("Batch")
-                Dim newRowItCode = _dtNewRow("It_Code")
-
-                Dim Itc_docno = _dtNewRow("Itc_Docno")
-                Dim Itc_DocType = _dtNewRow("Itc_Doctype")
-                Dim Itc_Slno = _dtNewRow("Itc_Slno")
 
                 QtyItemTot = Val(_dtNewRow("Qtyconsum"))
                 QtyLooseTot = Val(_dtNewRow("Looseconsum"))
@@ -1240,7 +1202,6 @@ Public Class Indent_Consumption
                                 End If
                             End With
                         Next
-                        Dim itnqty As Integer = If(IsDBNull(_DtrowM.Rows(i)("Itn_Qty")), 0, _DtrowM.Rows(i)("Itn_Qty"))
                         _Drow("Slno") = _DtProList.Rows.Count + 1
                         _Drow("Batch") = _DtrowM.Rows(i)("Batch").ToString()
                         _Drow("Itc_Desc") = Itc_Desc
@@ -1261,7 +1222,6 @@ Public Class Indent_Consumption
                         qtyflagstk = False
                         LooseflagBreakable = False
                         If QtyItemTot > 0 Or QtyLooseTot > 0 Then
-                            Dim vbatch As String = _DtrowM.Rows(i)("Batch").ToString.Trim
                             Dim Itemoh As Integer = _DtrowM.Rows(i)("Itn_Qty").ToString
                             Dim LooseItemoh As String = _DtrowM.Rows(i)("Itn_Loose").ToString
 
@@ -1281,15 +1241,6 @@ Public Class Indent_Consumption
                                         Exit Sub
                                     End If
 
-                                End If
-
-                                Dim itemqty As Decimal = 0
-                                If IsDBNull(_Drow("Qtyconsum")) Then
-                                    itemqty = 0
-                                ElseIf _Drow("Qtyconsum") = "" Then
-                                    itemqty = 0
-                                Else
-                                    itemqty = Convert.ToDecimal(_Drow("Qtyconsum"))
                                 End If
                             End If
                             If (Itemoh > 0 Or LooseItemoh > 0) And QtyLooseTot > 0 Then
@@ -1314,12 +1265,6 @@ Public Class Indent_Consumption
 
                             QtyItem = Convert.ToInt32(QtyItem + Convert.ToDecimal(_Drow("Qtyconsum")))
                             QtyItemLoose = Convert.ToInt32(QtyItemLoose + Convert.ToDecimal(_Drow("Looseconsum")))
-                            If ncount = 0 Then
-                                total_Amount = (QtyItem + QtyItemLoose)
-                            End If
-
-
-                            total_Amount = total_Amount - (Convert.ToDecimal(Itemoh) + Convert.ToDecimal(LooseItemoh))
 
                             If (QtyItemLoose + QtyItem) > 0 Then
                                 If (QtyItemLoose < QtyLooseTot And QtyLooseTot > Convert.ToDecimal(LooseItemoh) And QtyLooseTot > 0) Then

@@ -44,7 +44,4 @@ Namespace Cylaza.Mediware.CAS.Core
 
     End Class
 
-    Public Class StoreRequisitionBLL
-    End Class
-
 End Namespace

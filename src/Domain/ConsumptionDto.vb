@@ -32,7 +32,4 @@ Namespace Cylaza.Mediware.CAS.Domain
         Public Property ReAgConspAmount As Decimal
     End Class
 
-    Public Class StockConsumptionDto
-    End Class
-
 End Namespace
