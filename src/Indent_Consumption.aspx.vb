@@ -105,7 +105,6 @@ Public Class Indent_Consumption
     End Sub
 
     Public Sub ClientSideJavaScriptExecute()
-        Dim _genfun As New GenFunction
         _genfun.RunScript(Me, " ResetRepeater();", False)
         _genfun.RunScript(Me, "keyCodeEnterFocusNext();", False)
     End Sub
@@ -141,7 +140,6 @@ Public Class Indent_Consumption
     End Sub
 
     Public Sub GetStoreRequisitionHistory()
-        Dim _genFun As New GenFunction
         Dim _Patient As New PatientBLL
         Dim Fdate, Tdate, TxnSerial, ptno As String
         ptno = ""
@@ -273,7 +271,6 @@ Public Class Indent_Consumption
         Dim dr As DataRow
         Dim SlNo As Integer = 0
         Dim tblItemSlno As Integer = 0
-        Dim _genFun As New GenFunction
 
         Try
             dt.Columns.Add("slno")
@@ -776,7 +773,6 @@ Public Class Indent_Consumption
 
     End Sub
     Protected Sub BackButton_ServerClick(sender As Object, e As EventArgs) Handles BackButton.ServerClick
-        Dim _genFun As New GenFunction
         txtpt_no.Enabled = True
         txtFDate.Value = Format(Date.Today.Date.AddDays(-1), "dd/MM/yyyy")
         txtTDate.Value = Format(Date.Today.Date, "dd/MM/yyyy")
@@ -975,7 +971,6 @@ Public Class Indent_Consumption
     End Function
 
     Protected Sub btnPendingSearch_ServerClick(sender As Object, e As EventArgs) Handles btnPendingSearch.ServerClick
-        Dim _genFun As New GenFunction
         Type = Request.QueryString("Type")
         Try
             GetStoreRequisitionHistory()
