@@ -634,8 +634,7 @@ Public Class Indent_Consumption
                 _genFun.RunScript(Me, "ShowError('Warning','Please add any item');", False)
                 Exit Sub
             End If
-            Dim [ctype] As String = Request.QueryString("Type")
-            If [ctype] = "" Or [ctype] = "P" Then
+            If pagetype = "" Or pagetype = "P" Then
                 If SaveConsumption() = True Then
                     initializeRepeater()
                     GenDocNo()
@@ -747,17 +746,17 @@ Public Class Indent_Consumption
                 Case "DeleteRow"
                     _dt = New IndentBLL().GetHistoryDetails(slno)
                     hdnSerial.Value = slno
-                    Dim chkstk = New IndentBLL().CheckingConsumptionStatus(slno)
-                    If Not IsNothing(chkstk) Then
-                        If chkstk = "CANCELD" Then
+                    Dim status = New IndentBLL().CheckingConsumptionStatus(slno)
+                    If Not IsNothing(status) Then
+                        If status = "CANCELD" Then
                             _genFun.RunScript(Me, "ShowError('Warning','Already Cancelled');", True)
-                        ElseIf chkstk = "CANNOT" Then
+                        ElseIf status = "CANNOT" Then
                             _genFun.RunScript(Me, "ShowError('Warning','Monthly stock processed, Cannot do cancel');", True)
-                        ElseIf chkstk = "DO" Then
+                        ElseIf status = "DO" Then
                             hdnActionState.Value = "Cancel"
                             hddecslno.Value = slno
                             _genFun.RunScript(Me, "UserMsgBox('Do you want to delete ?','Confirmation');", False)
-                        ElseIf chkstk = "OPEN" Then
+                        ElseIf status = "OPEN" Then
                             _genFun.RunScript(Me, "ShowError('Warning','Open date is null.');", True)
                         End If
                     Else
@@ -890,11 +889,11 @@ Public Class Indent_Consumption
                 Next
             End With
 
-            Dim ReuestNo = New IndentBLL().InsertConsumption(consumptDto)
-            If IsNothing(ReuestNo) Then Return False
-            If TypeOf (ReuestNo) Is String Then
-                If ReuestNo = "ERROR" Then Return False
-                hdnSerial.Value = ReuestNo
+            Dim RequestNo = New IndentBLL().InsertConsumption(consumptDto)
+            If IsNothing(RequestNo) Then Return False
+            If TypeOf (RequestNo) Is String Then
+                If RequestNo = "ERROR" Then Return False
+                hdnSerial.Value = RequestNo
                 Return True
             End If
             Return False
@@ -908,23 +907,23 @@ Public Class Indent_Consumption
         Dim slno As String = hdnSerial.Value
         hdnConformtn.Value = "DeleteDirec"
         Try
-            Dim hdt As Object = New IndentBLL().CheckingConsumptionStatus(slno)
-            If Not IsNothing(hdt) Then
+            Dim status As Object = New IndentBLL().CheckingConsumptionStatus(slno)
+            If Not IsNothing(status) Then
                 _genFun.RunScript(Me, "$('#btnPrint').show();", True)
-                If hdt = "CANCELD" Then
+                If status = "CANCELD" Then
                     _genFun.RunScript(Me, "ShowError('Warning','Already Cancelled');", False)
-                ElseIf hdt = "MARK" Then
+                ElseIf status = "MARK" Then
                     _genFun.RunScript(Me, "ShowError('Warning','Some Items already approved, Cannot delete');", False)
-                ElseIf hdt = "CANNOT" Then
+                ElseIf status = "CANNOT" Then
                     _genFun.RunScript(Me, "ShowError('Warning','Monthly stock processed, Cannot delete');", False)
-                ElseIf hdt = "DO" Then
+                ElseIf status = "DO" Then
                     Dim consumpdt As Date
                     If Not _genFun.ConvertToDate(div_date.InnerText, consumpdt, "dd/MM/yyyy") Then
                         _genFun.RunScript(Me, "ShowError('Error','Invalid Date');", False)
                         Exit Sub
                     End If
-                    Dim i As Integer = New PharmacyStoreBLL().CheckMonthlyProcessExists(Session("IndentOutletCode"), consumpdt, "O")
-                    If i = 0 Then
+                    Dim openMonths As Integer = New PharmacyStoreBLL().CheckMonthlyProcessExists(Session("IndentOutletCode"), consumpdt, "O")
+                    If openMonths = 0 Then
                         _genFun.RunScript(Me, "ShowError('Warning','Stock process already done. Cannot delete the consumption entry');", False)
                         _genFun.RunScript(Me, "$('.hide').hide();", False)
                         _genFun.RunScript(Me, "$('#BackButton').show();", False)
@@ -934,7 +933,7 @@ Public Class Indent_Consumption
                     hddecslno.Value = slno
                     _genFun.RunScript(Me, "UserMsgBox('Do you want to delete ?','Confirmation');", False)
 
-                ElseIf hdt = "OPEN" Then
+                ElseIf status = "OPEN" Then
                     _genFun.RunScript(Me, "ShowError('Warning','Open date is null.');", False)
                 End If
             Else
@@ -949,8 +948,8 @@ Public Class Indent_Consumption
 
     Function DeleteConsumptionCheck(ByVal decSlno As String) As Boolean
         Try
-            Dim hdt As Object = New IndentBLL().DeleteConsumption(decSlno)
-            If Not IsNothing(hdt) Then
+            Dim deleted As Object = New IndentBLL().DeleteConsumption(decSlno)
+            If Not IsNothing(deleted) Then
                 hdnEdtDbSerialNo.Value = decSlno
                 ClientSideJavaScriptExecute()
             Else
@@ -1174,7 +1173,7 @@ Public Class Indent_Consumption
                         Dim itembatch As String = _DtrowM.Rows(i)("Batch").ToString.Trim
                         Dim DBItcode As String = _DtrowM.Rows(i)("IT_CODE").ToString.Trim
                         Dim Itemdocno As String = _DtrowM.Rows(i)("ITC_DOCNO").ToString.Trim
-                        Dim Itemdotype As String = _DtrowM.Rows(i)("ITC_DOCTYPE").ToString.Trim
+                        Dim Itemdoctype As String = _DtrowM.Rows(i)("ITC_DOCTYPE").ToString.Trim
                         Dim Itemslno As String = _DtrowM.Rows(i)("ITC_SLNO").ToString.Trim
                         If i > _DtrowM.Rows.Count - 1 Then
                             _genFun.RunScript(Me, "ShowError('Warning','Requested quantity is not avalilable. Available quantity is  " & Val(_DtrowM.Rows(i)("Itn_Qoh")) & " (No.)');", False)
@@ -1183,7 +1182,7 @@ Public Class Indent_Consumption
                         End If
                         For j As Integer = 0 To _DtProList.Rows.Count - 1
                             With _DtProList
-                                If .Rows(j)("Batch") = itembatch And .Rows(j)("It_Code") = DBItcode And .Rows(j)("Itc_Docno") = Itemdocno And .Rows(j)("Itc_Doctype") = Itemdotype And .Rows(j)("Itc_Slno") = Itemslno Then
+                                If .Rows(j)("Batch") = itembatch And .Rows(j)("It_Code") = DBItcode And .Rows(j)("Itc_Docno") = Itemdocno And .Rows(j)("Itc_Doctype") = Itemdoctype And .Rows(j)("Itc_Slno") = Itemslno Then
                                     _DtrowM.Rows.RemoveAt(i)
                                     _DtrowM.AcceptChanges()
                                     _genFun.RunScript(Me, "ShowError('Warning','Item already added');", False)
@@ -1191,7 +1190,7 @@ Public Class Indent_Consumption
                                     itembatch = _DtrowM.Rows(i)("Batch").ToString.Trim
                                     DBItcode = _DtrowM.Rows(i)("IT_CODE").ToString.Trim
                                     Itemdocno = _DtrowM.Rows(i)("ITC_DOCNO").ToString.Trim
-                                    Itemdotype = _DtrowM.Rows(i)("ITC_DOCTYPE").ToString.Trim
+                                    Itemdoctype = _DtrowM.Rows(i)("ITC_DOCTYPE").ToString.Trim
                                     Itemslno = _DtrowM.Rows(i)("ITC_SLNO").ToString.Trim
                                     j = -1
                                 End If
