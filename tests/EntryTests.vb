@@ -1,4 +1,4 @@
-''' <summary>Jobs 5 to 9: the item lines of a new consumption, and saving it.</summary>
+''' <summary>The item lines of a new consumption, and saving it.</summary>
 Public Class EntryTests
     Private ReadOnly browser As New Browser()
 

@@ -1,6 +1,6 @@
 Imports System.Text.RegularExpressions
 
-''' <summary>Jobs 10 to 14: the history of saved consumptions, viewing, cancelling and printing one, back to a new entry;
+''' <summary>The history of saved consumptions, viewing, cancelling and printing one, back to a new entry;
 ''' and the status checks that cancelling rests on.</summary>
 Public Class HistoryTests
     Private ReadOnly browser As New Browser()

@@ -1,4 +1,4 @@
-''' <summary>Jobs 1 to 4: opening the page stock-wise and patient-wise, the patient look-up and the batch list;
+''' <summary>Opening the page stock-wise and patient-wise, the patient look-up and the batch list;
 ''' and the sign-in that comes before them.</summary>
 Public Class OpenPageTests
     Private ReadOnly browser As New Browser()
